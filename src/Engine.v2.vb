@@ -153,7 +153,7 @@ Module Engine
         Dim xItems As Integer = xFileList.Count
         xPercent = 0
         For Each xFile As String In xFileList
-            If W_DeleteDropboxContentsOnly.CancellationPending Then Exit Sub
+            If W_DeleteDropboxContentsOnly.CancellationPending Then e.Cancel = True : Exit Sub
             xPercent += 1
             ' Example: file 1 of 3 gives 33.3, which becomes 33 when converted to Integer. When no
             ' files are found the loop never runs, so there is no division by zero.
@@ -225,7 +225,7 @@ Module Engine
         Dim IgnoreAll As Boolean = False
         ' xFolders is at least 1, because AddToCopyList always adds the root folder.
         For Each xFolder As String In xFolderList
-            If W_CopyDropboxToArchive.CancellationPending Then Exit Sub
+            If W_CopyDropboxToArchive.CancellationPending Then e.Cancel = True : Exit Sub
             xCycleCounter = xCycleCounter + 1
             ' Example: folder 3 of 6 gives 10 + 15 = 25.
             W_CopyDropboxToArchive.ReportProgress(10 + ((xCycleCounter * 30) / xFolders))
@@ -236,7 +236,7 @@ Module Engine
         Next
 
         For Each xFileSource As String In xFileList
-            If W_CopyDropboxToArchive.CancellationPending Then Exit Sub
+            If W_CopyDropboxToArchive.CancellationPending Then e.Cancel = True : Exit Sub
             xPercent += 1
             W_CopyDropboxToArchive.ReportProgress(40 + ((xPercent * 60) / xItems))
             If System.IO.File.Exists(SettingsController.DocumentsPath & xFileSource.Substring(SettingsController.DropboxPath.Length)) Then
