@@ -283,7 +283,7 @@ Module Engine
         dirList.Add(Dirpath)
         Dim s As String
         For Each s In System.IO.Directory.GetFiles(Dirpath)
-            If W_DeleteDropboxContentsOnly.CancellationPending Then Exit Sub
+            If W_CopyDropboxToArchive.CancellationPending Then Exit Sub
             fileList.Add(s)
         Next
         For Each s In System.IO.Directory.GetDirectories(Dirpath)
