@@ -47,11 +47,12 @@ Module Engine
     End Sub
 
     ''' <summary>
-    ''' Also runs whenever the full delete worker completes, so a full wipe is always followed by
-    ''' rebuilding the archive's folder tree. The progress bar and stop button stay visible between
-    ''' the two steps.
+    ''' Also runs whenever the full delete worker completes, so a full wipe is followed by
+    ''' rebuilding the archive's folder tree, unless it was stopped or failed. The progress bar and
+    ''' stop button stay visible between the two steps.
     ''' </summary>
-    Public Sub CopyFoldersToDropbox() Handles W_DeleteDropboxFull.RunWorkerCompleted
+    Public Sub CopyFoldersToDropbox(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles W_DeleteDropboxFull.RunWorkerCompleted
+        If e.Cancelled Then ClearUp(sender, e) : Exit Sub
         main.progressB.Style = ProgressBarStyle.Marquee
         main.progressB.Show()
         main.stopB.Show()
@@ -88,7 +89,8 @@ Module Engine
 
     ''' <summary>
     ''' The full delete worker is left out of this handler on purpose. Its completion starts the
-    ''' folder rebuild instead of ending the operation.
+    ''' folder rebuild instead of ending the operation, and comes here only when it was stopped
+    ''' or failed.
     ''' </summary>
     Public Sub ClearUp(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles W_CopyDropboxToArchive.RunWorkerCompleted, W_CopyFoldersToDropbox.RunWorkerCompleted, W_DeleteDropboxContentsOnly.RunWorkerCompleted
         main.progressB.Hide()
@@ -114,10 +116,11 @@ Module Engine
         Try
             DeleteDirFull(SettingsController.DropboxPath)
             ' When stopped, the Dropbox root may already be gone, and it is not recreated.
-            If W_DeleteDropboxFull.CancellationPending Then Exit Sub
+            If W_DeleteDropboxFull.CancellationPending Then e.Cancel = True : Exit Sub
             System.IO.Directory.CreateDirectory(SettingsController.DropboxPath)
         Catch ex As Exception
             MsgBox("Error: " & ex.Message, MsgBoxStyle.Critical)
+            e.Cancel = True
         End Try
     End Sub
 

@@ -40,6 +40,15 @@ Public Class JobTests
         Return IO.Directory.GetFiles(folder, "*", IO.SearchOption.AllDirectories)
     End Function
 
+    ''' <summary>While it runs, presses the first button (Yes or OK) of each MsgBox on the test thread.</summary>
+    Private WithEvents MsgBoxAnswerer As New Timer With {.Interval = 50}
+
+    Private Sub AnswerMsgBox() Handles MsgBoxAnswerer.Tick
+        For Each box As Form In Application.OpenForms.OfType(Of Form).Where(Function(f) f.Modal).ToList()
+            box.AcceptButton.PerformClick()
+        Next
+    End Sub
+
     <Fact>
     Public Sub Start_MainWindowLoadsTheSavedPathsEndingInBackslash()
         SaveSetting("DropboxArchiver", "GeneralSettings", "DBPath", Root & "db")
@@ -126,6 +135,20 @@ Public Class JobTests
         Assert.False(IO.Directory.Exists(Dropbox & "gone"))
         Assert.True(IO.Directory.Exists(Dropbox & "x\y"))
         Assert.True(IO.Directory.Exists(Dropbox & "z"))
+
+        ' Stop during the wipe, as the window runs it: the worker ends as stopped, no rebuild starts.
+        MakeFiles(Dropbox, "", "r1.txt")
+        MakeFiles(Docs, "", "new\n1.txt")
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        MsgBoxAnswerer.Start()
+        Engine.DeleteDropboxFull()
+        Engine.StopAction()
+        Do While Engine.W_DeleteDropboxFull.IsBusy Or Engine.W_CopyFoldersToDropbox.IsBusy
+            Application.DoEvents()
+        Loop
+        MsgBoxAnswerer.Stop()
+        Assert.True(IO.File.Exists(Dropbox & "r1.txt"))
+        Assert.False(IO.Directory.Exists(Dropbox & "new"))
     End Sub
 
     <Fact>
