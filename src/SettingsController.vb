@@ -1,6 +1,7 @@
 ''' <summary>
-''' Holds the two root paths that Engine uses. Both always end with "\", because Engine builds
-''' mapped paths by plain concatenation of a root and a relative path.
+''' Holds the two root paths that Engine uses. Both always end with "\" (or are empty after Settings
+''' saved an empty field), because Engine builds mapped paths by plain concatenation of a root and a
+''' relative path.
 ''' </summary>
 Module SettingsController
 

@@ -23,11 +23,12 @@ Public Class SettingsDlg
         End If
 
         ' The existence checks above use the text as typed, while the stored paths always end in a
-        ' backslash, so C:\Dropbox is saved as C:\Dropbox\.
-        If Not dbpathT.Text.EndsWith("\") Then
+        ' backslash, so C:\Dropbox is saved as C:\Dropbox\. An empty field stays empty, so the next
+        ' start takes the default path.
+        If dbpathT.Text <> "" And Not dbpathT.Text.EndsWith("\") Then
             dbpathT.Text &= "\"
         End If
-        If Not docspathT.Text.EndsWith("\") Then
+        If docspathT.Text <> "" And Not docspathT.Text.EndsWith("\") Then
             docspathT.Text &= "\"
         End If
 

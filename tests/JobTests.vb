@@ -192,5 +192,13 @@ Public Class JobTests
         Forms.SettingsDlg.cancelB.PerformClick()
         Assert.Equal(Dropbox, SettingsController.DropboxPath)
         Assert.Equal(Dropbox, GetSetting("DropboxArchiver", "GeneralSettings", "DBPath", ""))
+
+        ' A cleared field saved anyway stays empty, and not "\", the drive root.
+        MsgBoxAnswerer.Start()
+        Forms.SettingsDlg.Show()
+        Forms.SettingsDlg.dbpathT.Text = ""
+        Forms.SettingsDlg.okB.PerformClick()
+        MsgBoxAnswerer.Stop()
+        Assert.Equal("", SettingsController.DropboxPath)
     End Sub
 End Class
