@@ -249,11 +249,11 @@ Module Engine
                 If Not IgnoreExisting And Not IgnoreAll Then
                     Dim sourceFile As New System.IO.FileInfo(xFileSource)
                     Dim destFile As New System.IO.FileInfo(SettingsController.DocumentsPath & xFileSource.Substring(SettingsController.DropboxPath.Length))
-                    Dim FilesizeComparison As String = "Source is newer"
-                    If sourceFile.LastWriteTime < destFile.LastWriteTime Then FilesizeComparison = "Destination is newer" Else If sourceFile.LastWriteTime = destFile.LastWriteTime Then FilesizeComparison = "Same last modified date"
-                    Dim DateComparison As String = "Source is larger"
-                    If sourceFile.Length < destFile.Length Then DateComparison = "Destination is larger" Else If sourceFile.Length = destFile.Length Then DateComparison = "Same size"
-                    OverwriteDlg.fileL.Text = "The file " & xFileSource & vbNewLine & "already exists in the destination folder." & vbNewLine & vbNewLine & FilesizeComparison & vbNewLine & DateComparison
+                    Dim DateComparison As String = "Source is newer"
+                    If sourceFile.LastWriteTime < destFile.LastWriteTime Then DateComparison = "Destination is newer" Else If sourceFile.LastWriteTime = destFile.LastWriteTime Then DateComparison = "Same last modified date"
+                    Dim FilesizeComparison As String = "Source is larger"
+                    If sourceFile.Length < destFile.Length Then FilesizeComparison = "Destination is larger" Else If sourceFile.Length = destFile.Length Then FilesizeComparison = "Same size"
+                    OverwriteDlg.fileL.Text = "The file " & xFileSource & vbNewLine & "already exists in the destination folder." & vbNewLine & vbNewLine & DateComparison & vbNewLine & FilesizeComparison
 
                     OverwriteDlg.allOthersC.Checked = False
                     OverwriteDlg.ShowDialog(main)
