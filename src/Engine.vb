@@ -148,19 +148,19 @@ Module Engine
 #Region "Delete all files from dropbox folders in tree"
     Public Sub W_DeleteDropboxContentsOnly_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles W_DeleteDropboxContentsOnly.DoWork
         System.Threading.Thread.Sleep(600)
-        Dim xPercent As Integer
+        Dim xFileCounter As Integer
         Dim xFileList As New List(Of String)
         ' The whole list is collected before anything is deleted, so the total is known for the
         ' percentage. Folders are kept; only files are removed.
         AddFilesToList(SettingsController.DropboxPath, xFileList)
         Dim xItems As Integer = xFileList.Count
-        xPercent = 0
+        xFileCounter = 0
         For Each xFile As String In xFileList
             If W_DeleteDropboxContentsOnly.CancellationPending Then e.Cancel = True : Exit Sub
-            xPercent += 1
+            xFileCounter += 1
             ' Example: file 1 of 3 gives 33.3, which becomes 33 when converted to Integer. When no
             ' files are found the loop never runs, so there is no division by zero.
-            W_DeleteDropboxContentsOnly.ReportProgress((xPercent * 100) / xItems)
+            W_DeleteDropboxContentsOnly.ReportProgress((xFileCounter * 100) / xItems)
             System.IO.File.Delete(xFile)
         Next
         e.Result = "Deleted " & xItems & " files from the Dropbox folders"
@@ -220,7 +220,7 @@ Module Engine
         AddToCopyList(SettingsController.DropboxPath, xFileList, xFolderList)
         Dim xItems As Integer = xFileList.Count
         Dim xCopiedFiles As Integer = 0
-        Dim xPercent As Integer = 0
+        Dim xFileCounter As Integer = 0
         Dim xFolders As Integer = xFolderList.Count
         Dim xCopiedFolders As Integer = 0
         Dim xCycleCounter As Integer = 0
@@ -240,8 +240,8 @@ Module Engine
 
         For Each xFileSource As String In xFileList
             If W_CopyDropboxToArchive.CancellationPending Then e.Cancel = True : Exit Sub
-            xPercent += 1
-            W_CopyDropboxToArchive.ReportProgress(40 + ((xPercent * 60) / xItems))
+            xFileCounter += 1
+            W_CopyDropboxToArchive.ReportProgress(40 + ((xFileCounter * 60) / xItems))
             If System.IO.File.Exists(SettingsController.DocumentsPath & xFileSource.Substring(SettingsController.DropboxPath.Length)) Then
                 ' Dialog results: Yes overwrites this file only. Retry overwrites this file and
                 ' every later one without asking. Abort skips this file and every later one. Any
