@@ -70,7 +70,7 @@ Module Engine
         W_CopyDropboxToArchive.RunWorkerAsync()
     End Sub
 
-        Public Sub StopAction()
+    Public Sub StopAction()
         Select Case StopMode
             Case StopOptions.DeleteDropboxFull
                 W_DeleteDropboxFull.CancelAsync()
